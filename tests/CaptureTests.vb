@@ -18,6 +18,8 @@ Public Class CaptureTests
 
     Public Sub Dispose() Implements IDisposable.Dispose
         form.Dispose()
+        Environment.CurrentDirectory = Path.GetTempPath()
+        Directory.Delete(folder, True)
     End Sub
 
     Private Function Saved() As String()
