@@ -70,7 +70,8 @@ Partial Public Class Form1
         Mempic = SelectObject(DestID, OldPic)
         retval = DeleteDC(SourceID)
         retval = DeleteDC(DestID)
-        ' Create a .NET Bitmap from the API bitmap
+        ' Create a .NET Bitmap from the API bitmap, releasing the one from the last capture
+        If oBackground IsNot Nothing Then oBackground.Dispose()
         oBackground = Bitmap.FromHbitmap(New IntPtr(Mempic))
         ' This must stay after FromHbitmap, because the GDI handle is still needed until the .NET
         ' Bitmap exists.
@@ -80,7 +81,7 @@ Partial Public Class Form1
         ' Example: "Screenshoot" & 0 & ".jpg" gives "Screenshoot0.jpg". A relative name lands in
         ' the current directory.
         fullname = filename.Text & var & ".jpg"
-        oBackground.Save(fullname)
+        oBackground.Save(fullname, Imaging.ImageFormat.Jpeg)
         ' This only runs if Save returned without throwing. The count starts at 0 on each run.
         var = var + 1
         If status = "Activated" Then
@@ -124,7 +125,7 @@ Partial Public Class Form1
             ' letters, digits and space. For example, "a" becomes "A", which is 65.
             Dim AscString As String = Asc(Char.ToUpper(e.KeyChar))
             hotkey = AscString
-            status = "Activated"
+            status = If(mactivate.Visible, "Deactivated", "Activated")
             MsgBox(e.KeyChar)
             txthotkey.Text = "Key: " & e.KeyChar
             setname.Enabled = True
@@ -138,9 +139,10 @@ Partial Public Class Form1
     End Sub
 
     Private Sub setname_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles setname.Click
-        ' The same button toggles. The second click ends naming and reactivates capturing.
+        ' The same button toggles. The second click ends naming and resumes capturing, unless the
+        ' tray menu deactivated it.
         If status = "settingname" Then
-            status = "Activated"
+            status = If(mactivate.Visible, "Deactivated", "Activated")
             filename.Enabled = False
             setkey.Enabled = True
             setname.Text = "Set filename"
@@ -157,13 +159,16 @@ Partial Public Class Form1
         ' 32 is the space key, matching the "Key: Spc" label below.
         hotkey = 32
         Me.trayicon.Icon = Me.Icon
-        Me.Hide()
+        ' Hidden once Load is over, as Show makes the form visible after Load.
+        Me.BeginInvoke(New MethodInvoker(AddressOf Me.Hide))
         status = "Activated"
         Me.trayicon.Text = "Elrinix Shooter" & " | " & status
         txthotkey.Text = "Key: Spc"
     End Sub
 
     Private Sub mexit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mexit.Click
+        ' The tray icon goes first: left to its finalizer, it keeps Mono from ending the process.
+        trayicon.Dispose()
         Application.Exit()
     End Sub
 
@@ -175,7 +180,7 @@ Partial Public Class Form1
 
     Private Sub mdeactivate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mdeactivate.Click
         status = "Deactivated"
-        mdeactivate.Text = "Activate"
+        mactivate.Text = "Activate"
         mdeactivate.Visible = False
         mactivate.Visible = True
         trayicon.Text = "Elrinix Shooter" & " | " & status

@@ -10,10 +10,9 @@ Public Class CaptureTests
     Public Sub New()
         Directory.CreateDirectory(folder)
         Environment.CurrentDirectory = folder
+        ' It starts hidden, so that the keys pressed reach no button of the form. A hidden form's
+        ' buttons can't be clicked: the tray menu's Settings shows it again first.
         form = StartForm()
-        ' Hidden, so that the keys pressed reach no button of the form. A hidden form's buttons
-        ' can't be clicked: the tray menu's Settings shows it again first.
-        form.btnhide.PerformClick()
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -32,10 +31,15 @@ Public Class CaptureTests
         Assert.Equal({"Screenshoot0.jpg"}, Saved())
         Using picture = Image.FromFile(Path.Combine(folder, "Screenshoot0.jpg"))
             Assert.Equal(Screen.PrimaryScreen.Bounds.Size, picture.Size)
+            Assert.Equal(Imaging.ImageFormat.Jpeg, picture.RawFormat)
         End Using
-        Assert.NotNull(form.PictureBox1.Image)
+        Dim first As Image = form.PictureBox1.Image
+        Assert.NotNull(first)
         Press("space")
         Assert.Equal({"Screenshoot0.jpg", "Screenshoot1.jpg"}, Saved())
+        ' The picture of the last capture is released once the next one takes its place.
+        Assert.NotSame(first, form.PictureBox1.Image)
+        Assert.Throws(Of ArgumentException)(Function() first.Width)
     End Sub
 
     <Fact>

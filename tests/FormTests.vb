@@ -1,8 +1,9 @@
 Public Class FormTests
 
     <Fact>
-    Public Sub StartsActivatedWithSpaceAndTrayIcon()
+    Public Sub StartsHiddenInTheTrayActivatedWithSpace()
         Using form = StartForm()
+            Assert.False(form.Visible)
             Assert.Equal("Activated", form.txtstatus.Text)
             Assert.Equal("Key: Spc", form.txthotkey.Text)
             Assert.Equal(32, GetType(Form1).GetField("hotkey", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(form))
@@ -14,6 +15,7 @@ Public Class FormTests
     <Fact>
     Public Sub SetFilenameTogglesNaming()
         Using form = StartForm()
+            form.msettings.PerformClick()
             form.setname.PerformClick()
             Pump(200)
             Assert.Equal("settingname", form.txtstatus.Text)
@@ -32,6 +34,7 @@ Public Class FormTests
     <Fact>
     Public Sub SetHotkeyTakesTheNextKeyPress()
         Using form = StartForm()
+            form.msettings.PerformClick()
             SetHotkey(form, "k")
             Assert.Equal("Key: k", form.txthotkey.Text)
             Assert.Equal("Activated", form.txtstatus.Text)
@@ -44,6 +47,7 @@ Public Class FormTests
     <Fact>
     Public Sub HideHidesTheForm()
         Using form = StartForm()
+            form.msettings.PerformClick()
             form.btnhide.PerformClick()
             Assert.False(form.Visible)
         End Using
@@ -68,10 +72,19 @@ Public Class FormTests
             Assert.False(form.mdeactivate.Visible)
             Assert.True(form.mactivate.Visible)
             Assert.Equal("Elrinix Shooter | Deactivated", form.trayicon.Text)
+            ' Setting a name or a key while deactivated leaves it deactivated.
+            form.msettings.PerformClick()
+            form.setname.PerformClick()
+            form.setname.PerformClick()
+            Pump(200)
+            Assert.Equal("Deactivated", form.txtstatus.Text)
+            SetHotkey(form, "k")
+            Assert.Equal("Deactivated", form.txtstatus.Text)
             form.mactivate.PerformClick()
             Pump(200)
             Assert.Equal("Activated", form.txtstatus.Text)
             Assert.True(form.mdeactivate.Visible)
+            Assert.Equal("Deactivate", form.mdeactivate.Text)
             Assert.False(form.mactivate.Visible)
             Assert.Equal("Elrinix Shooter | Activated", form.trayicon.Text)
         End Using
