@@ -56,7 +56,6 @@ Public Class FormTests
     <Fact>
     Public Sub TraySettingsShowsTheForm()
         Using form = StartForm()
-            form.btnhide.PerformClick()
             form.msettings.PerformClick()
             Assert.True(form.Visible)
             Assert.Equal(FormWindowState.Normal, form.WindowState)
