@@ -93,7 +93,7 @@ Partial Public Class Form1
     End Sub
 
     Private Declare Function GetAsyncKeyState Lib "user32" (ByVal vkey As Integer) As Short
-    Private Sub Timer1_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles checkkeypress.Tick
+    Private Sub checkkeypress_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles checkkeypress.Tick
         txtstatus.Text = status
         ' The timer always ticks, but while a key or name is being set no capture happens.
         If status = "Activated" Then
@@ -112,7 +112,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnhide.Click
+    Private Sub btnhide_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnhide.Click
         ' 1 is FormWindowState.Minimized.
         Me.WindowState = 1
         Me.Hide()
