@@ -10,7 +10,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Public var As Integer
+    Public shotNumber As Integer
     Dim keyPressed
 
     Dim status As String
@@ -80,10 +80,10 @@ Partial Public Class Form1
         Dim fullname As String
         ' Example: "Screenshoot" & 0 & ".jpg" gives "Screenshoot0.jpg". A relative name lands in
         ' the current directory.
-        fullname = filename.Text & var & ".jpg"
+        fullname = filename.Text & shotNumber & ".jpg"
         oBackground.Save(fullname, Imaging.ImageFormat.Jpeg)
         ' This only runs if Save returned without throwing. The count starts at 0 on each run.
-        var = var + 1
+        shotNumber = shotNumber + 1
         If status = "Activated" Then
             If cbeep.Checked = True Then
                 Beep()
