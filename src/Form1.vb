@@ -34,7 +34,7 @@ Partial Public Class Form1
     Private Declare Function CreateCompatibleBitmap Lib "GDI32" (ByVal hDC As Integer, ByVal nWidth As Integer, ByVal nHeight As Integer) As Integer
     Private Declare Function GetDeviceCaps Lib "gdi32" (ByVal hdc As Integer, ByVal nIndex As Integer) As Integer
     Private Declare Function SelectObject Lib "GDI32" (ByVal hDC As Integer, ByVal hObject As Integer) As Integer
-    Private Declare Function BitBlt Lib "GDI32" (ByVal srchDC As Integer, ByVal srcX As Integer, ByVal srcY As Integer, ByVal srcW As Integer, ByVal srcH As Integer, ByVal desthDC As Integer, ByVal destX As Integer, ByVal destY As Integer, ByVal op As Integer) As Integer
+    Private Declare Function BitBlt Lib "GDI32" (ByVal desthDC As Integer, ByVal destX As Integer, ByVal destY As Integer, ByVal destW As Integer, ByVal destH As Integer, ByVal srchDC As Integer, ByVal srcX As Integer, ByVal srcY As Integer, ByVal op As Integer) As Integer
     Private Declare Function DeleteDC Lib "GDI32" (ByVal hDC As Integer) As Integer
     Private Declare Function DeleteObject Lib "GDI32" (ByVal hObj As Integer) As Integer
 
@@ -62,8 +62,7 @@ Partial Public Class Form1
         FH = GetDeviceCaps(SourceID, VERTRES) 'get screenheight
         Mempic = CreateCompatibleBitmap(SourceID, FW, FH) 'create bitmap of screen (height/width)
         OldPic = SelectObject(DestID, Mempic) 'put bmp into API
-        ' BitBlt takes the destination first, whatever the declared names say. The screen DC is
-        ' copied from 0,0 into the memory bitmap.
+        ' The screen DC is copied from 0,0 into the memory bitmap.
         retval = BitBlt(DestID, 0, 0, FW, FH, SourceID, 0, 0, SRCCOPY) 'do actual copy here
         ' The old bitmap must be selected back before DeleteDC, so Mempic is released from the
         ' memory DC and can be used on its own.
