@@ -112,8 +112,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub btnhide_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnhide.Click
-        ' 1 is FormWindowState.Minimized.
-        Me.WindowState = 1
+        Me.WindowState = FormWindowState.Minimized
         Me.Hide()
     End Sub
 
@@ -155,8 +154,8 @@ Partial Public Class Form1
     End Sub
 
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        ' 32 is the space key, matching the "Key: Spc" label below.
-        hotkey = 32
+        ' The space key, matching the "Key: Spc" label below.
+        hotkey = Keys.Space
         Me.trayicon.Icon = Me.Icon
         ' Hidden once Load is over, as Show makes the form visible after Load.
         Me.BeginInvoke(New MethodInvoker(AddressOf Me.Hide))
@@ -173,8 +172,7 @@ Partial Public Class Form1
 
     Private Sub msettings_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles msettings.Click
         Me.Show()
-        ' 0 is FormWindowState.Normal.
-        Me.WindowState = 0
+        Me.WindowState = FormWindowState.Normal
     End Sub
 
     Private Sub mdeactivate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mdeactivate.Click
