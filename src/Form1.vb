@@ -11,11 +11,9 @@ Partial Public Class Form1
     End Sub
 
     Public shotNumber As Integer
-    Dim keyPressed
 
     Dim status As String
     Dim hotkey As Integer
-    Dim i As Integer
 
     '
     ' BitBlt dwRop constants
@@ -55,7 +53,6 @@ Partial Public Class Form1
         Dim DestID As Integer 'this forms DC to paste info/data to
         Dim Mempic As Integer 'bitmap holder
         Dim OldPic As Integer 'bitmap holder
-        Dim retval As Integer 'return value from BitBlt API function
         SourceID = CreateDC("DISPLAY", "", "", "") 'set to native display driver
         DestID = CreateCompatibleDC(SourceID)
         FW = GetDeviceCaps(SourceID, HORZRES) 'get screenwidth
@@ -63,12 +60,12 @@ Partial Public Class Form1
         Mempic = CreateCompatibleBitmap(SourceID, FW, FH) 'create bitmap of screen (height/width)
         OldPic = SelectObject(DestID, Mempic) 'put bmp into API
         ' The screen DC is copied from 0,0 into the memory bitmap.
-        retval = BitBlt(DestID, 0, 0, FW, FH, SourceID, 0, 0, SRCCOPY) 'do actual copy here
+        BitBlt(DestID, 0, 0, FW, FH, SourceID, 0, 0, SRCCOPY) 'do actual copy here
         ' The old bitmap must be selected back before DeleteDC, so Mempic is released from the
         ' memory DC and can be used on its own.
         Mempic = SelectObject(DestID, OldPic)
-        retval = DeleteDC(SourceID)
-        retval = DeleteDC(DestID)
+        DeleteDC(SourceID)
+        DeleteDC(DestID)
         ' Create a .NET Bitmap from the API bitmap, releasing the one from the last capture
         If oBackground IsNot Nothing Then oBackground.Dispose()
         oBackground = Bitmap.FromHbitmap(New IntPtr(Mempic))
@@ -96,14 +93,9 @@ Partial Public Class Form1
         txtstatus.Text = status
         ' The timer always ticks, but while a key or name is being set no capture happens.
         If status = "Activated" Then
-
-            Dim Key As Integer = hotkey
-            keyPressed = GetAsyncKeyState(Key)
-
-
             ' -32767 is &H8001: the key is down now and was pressed since the last poll. A held
             ' key reads -32768, so one press gives one capture.
-            If keyPressed = -32767 Then
+            If GetAsyncKeyState(hotkey) = -32767 Then
                 Call CaptureScreen()
                 PictureBox1.Image = oBackground
             End If
@@ -121,8 +113,7 @@ Partial Public Class Form1
         If status = "settingkey" Then
             ' Asc of the upper-cased character is used as the virtual-key code, which matches for
             ' letters, digits and space. For example, "a" becomes "A", which is 65.
-            Dim AscString As String = Asc(Char.ToUpper(e.KeyChar))
-            hotkey = AscString
+            hotkey = Asc(Char.ToUpper(e.KeyChar))
             status = If(mactivate.Visible, "Deactivated", "Activated")
             MsgBox(e.KeyChar)
             txthotkey.Text = "Key: " & e.KeyChar
